@@ -4,9 +4,7 @@ Imports System.Drawing.Imaging
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const mxnd As Integer = 20000
-    Dim xg1 As Single, yg1 As Single, xg2 As Single, yg2 As Single, sx As Single, sy As Single, _
-    xoff As Single, yoff As Single, sx0 As Single, sy0 As Single, xoff0 As Single, yoff0 As Single
+    Dim xg1 As Single
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '  ********** register security **********
@@ -50,8 +48,9 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub 読み込みToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 読み込みToolStripMenuItem.Click
-        iremeshcode = 0
+    Private Sub 読み込みToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 読み込みToolStripMenuItem.Click, リスタートToolStripMenuItem.Click
+        ' リスタート takes up the model that femtemp holds, without asking for a file.
+        iremeshcode = If(sender Is リスタートToolStripMenuItem, 1, 0)
         Call dataread()
         ToolStripMenuItem3.Enabled = True
         ToolStripMenuItem4.Enabled = True
@@ -71,7 +70,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub メッシュ生成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メッシュ生成ToolStripMenuItem.Click
+    Private Sub メッシュ生成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メッシュ生成ToolStripMenuItem.Click, メッシュ作成ToolStripMenuItem.Click, 再描画ToolStripMenuItem.Click
         ' ######################### メッシュ生成ToolStripMenuItem_Click ######################
         Call draw1()
     End Sub
@@ -353,6 +352,10 @@ Partial Public Class Form1
         Dim idiffold As Integer, l As Integer, nodiff As Integer, it As Integer
 
         idiffold = idiff
+        ' The numbering stays as it is unless a start node improves on it.
+        For jk = 1 To npt
+            jnt(jk) = jk
+        Next
         For js = 1 To npt
             For jk = 1 To npt
                 numn(jk) = 0

@@ -245,7 +245,7 @@ Partial Public Class Form1
             For k = 1 To npt
                 Print(2, Format(k, "  ####  ") & " , ")
                 Print(2, Format(xx(k), "#.####e+00 ") & " , ")
-                Print(2, Format(yy(k), " #.####e+00") & vbCrLf)
+                Print(2, Format(yy(k), "#.####e+00") & vbCrLf)
             Next k
             For k = 1 To nm
                 Print(2, k & " , ")
@@ -270,8 +270,8 @@ Partial Public Class Form1
             Next k
             For k = 1 To nf
                 Print(2, ff(k) & " , ")
-                Print(2, tf(2 * k - 1) & " , ")
-                Print(2, tf(2 * k) & vbCrLf)
+                Print(2, tf1(2 * ff(k) - 1) & " , ")
+                Print(2, tf1(2 * ff(k)) & vbCrLf)
             Next k
             Print(2, NAME1 & vbCrLf)
             FileClose(2)
@@ -353,7 +353,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub コピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コピーToolStripMenuItem.Click
+    Private Sub コピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コピーToolStripMenuItem.Click, コピーToolStripMenuItem1.Click
         Clipboard.SetData(DataFormats.Bitmap, PictureBox1.Image)
     End Sub
 

@@ -402,6 +402,72 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub MisesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MisesToolStripMenuItem.Click
+        Call stressdraw(vonmis, "Mises")
+    End Sub
+
+    Private Sub SigmaxToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SigmaxToolStripMenuItem.Click
+        Call stressdraw(sigmax, "Sigma_x")
+    End Sub
+
+    Private Sub SigmayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SigmayToolStripMenuItem.Click
+        Call stressdraw(sigmay, "Sigma_y")
+    End Sub
+
+    Private Sub TauxyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TauxyToolStripMenuItem.Click
+        Call stressdraw(tauxy, "Tau_xy")
+    End Sub
+
+    Private Sub 変形図ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 変形図ToolStripMenuItem.Click
+        Call draw1()
+        Call deformed()
+    End Sub
+
+    ''' <summary>
+    ''' Fills each element in the colour of the mean of its four nodal values of sv, from blue at
+    ''' the lowest nodal value to red at the highest, draws the mesh lines on top and a legend of
+    ''' the two values, and names the stress and its largest value in the status bar.
+    ''' </summary>
+    Private Sub stressdraw(ByVal sv() As Single, ByVal sname As String)
+        Dim smin, smax, t As Single
+        Dim imax As Integer = 1
+        Dim nd(3) As Integer
+        Dim pt(3) As PointF
+        smin = sv(1)
+        smax = sv(1)
+        For i = 2 To npt
+            If sv(i) < smin Then smin = sv(i)
+            If sv(i) > smax Then
+                smax = sv(i)
+                imax = i
+            End If
+        Next
+        Call draw1()
+        For pass = 1 To 2
+            For j = 1 To net
+                nd(0) = ii(j)
+                nd(1) = jj(j)
+                nd(2) = kk(j)
+                nd(3) = ll(j)
+                For k = 0 To 3
+                    pt(k) = New PointF(sx * xx(nd(k)) + xoff, sy * yy(nd(k)) + yoff)
+                Next
+                If pass = 1 Then
+                    t = 0
+                    If smax > smin Then t = ((sv(nd(0)) + sv(nd(1)) + sv(nd(2)) + sv(nd(3))) / 4 - smin) / (smax - smin)
+                    g.FillPolygon(New SolidBrush(Color.FromArgb(CInt(255 * t), 0, CInt(255 * (1 - t)))), pt)
+                Else
+                    g.DrawPolygon(Pens.Black, pt)
+                End If
+            Next
+        Next
+        g.FillRectangle(Brushes.Blue, 10, 10, 16, 12)
+        g.DrawString(Format(smin, "0.000e+00"), myfont1, Brushes.Black, 30, 8)
+        g.FillRectangle(Brushes.Red, 10, 28, 16, 12)
+        g.DrawString(Format(smax, "0.000e+00"), myfont1, Brushes.Black, 30, 26)
+        ToolStripStatusLabel1.Text = " ■" & sname & " 最大値 = " & smax & " (節点番号 " & imax & ")"
+    End Sub
+
     ''' <summary>
     '''    境界条件表示
     ''' </summary>

@@ -65,68 +65,14 @@ Partial Public Class Form1
                 For jj1 = 1 To 3
                     eta = GIP(ii2)
                     zi = GIP(jj1)
-                    ' A collapsed element or coincident nodes give uxx = 0, and the divisions
-                    ' below then fail.
-                    uxx = ((x1 - x2) * (y3 - y4) - (x3 - x4) * (y1 - y2)) * eta + ((x1 - x4) * (y2 - y3) - (x2 - x3) * (y1 - y4)) * zi - ((x1 - x3) * (y2 - y4) - (x2 - x4) * (y1 - y3))
+                    Call bmatrix(x1, y1, x2, y2, x3, y3, x4, y4, eta, zi, dlt, uxx)
                     ' The stiffness is scaled by -uxx/8, so a node order that makes uxx positive
                     ' makes the element stiffness negative.
                     uyy = -uxx / 8.0
-                    zz1 = ((y3 - y4) * eta + (y2 - y3) * zi - y2 + y4) / uxx
-                    zz2 = (-(y3 - y4) * eta - (y1 - y4) * zi + y1 - y3) / uxx
-                    zz3 = (-(y1 - y2) * eta + (y1 - y4) * zi + y2 - y4) / uxx
-                    zz4 = ((y1 - y2) * eta - (y2 - y3) * zi - y1 + y3) / uxx
-                    yy1 = (-(x3 - x4) * eta - (x2 - x3) * zi + x2 - x4) / uxx
-                    yy2 = ((x3 - x4) * eta + (x1 - x4) * zi - x1 + x3) / uxx
-                    yy3 = ((x1 - x2) * eta - (x1 - x4) * zi - x2 + x4) / uxx
-                    yy4 = (-(x1 - x2) * eta + (x2 - x3) * zi + x1 - x3) / uxx
-                    ' The rows are εx, εy and γxy; the columns alternate the x and y DOFs of the
-                    ' four nodes in element order.
-                    dlt(1, 1) = zz1
-                    dlt(1, 2) = 0
-                    dlt(1, 3) = zz2
-                    dlt(1, 4) = 0
-                    dlt(1, 5) = zz3
-                    dlt(1, 6) = 0
-                    dlt(1, 7) = zz4
-                    dlt(1, 8) = 0
-                    dlt(2, 1) = 0
-                    dlt(2, 2) = yy1
-                    dlt(2, 3) = 0
-                    dlt(2, 4) = yy2
-                    dlt(2, 5) = 0
-                    dlt(2, 6) = yy3
-                    dlt(2, 7) = 0
-                    dlt(2, 8) = yy4
-                    dlt(3, 1) = yy1
-                    dlt(3, 2) = zz1
-                    dlt(3, 3) = yy2
-                    dlt(3, 4) = zz2
-                    dlt(3, 5) = yy3
-                    dlt(3, 6) = zz3
-                    dlt(3, 7) = yy4
-                    dlt(3, 8) = zz4
                     area2 = uyy
-                    ' Nonzero th gives plane stress scaled by th; zero th gives plane strain per
-                    ' unit thickness, where hh4 = 0.5 divides by zero.
-                    If th <> 0 Then
-                        area2 = area2 * th
-                        ee1 = ff4 / (1.0 - hh4 * hh4)
-                        ee2 = ee1 * hh4
-                        ee3 = 0.5 * ff4 / (1.0 + hh4)
-                    Else
-                        ee1 = ff4 * (1.0 - hh4) / ((1.0 + hh4) * (1.0 - 2.0 * hh4))
-                        ee2 = ff4 * hh4 / ((1.0 + hh4) * (1.0 - 2.0 * hh4))
-                        ee3 = 0.5 * ff4 / (1.0 + hh4)
-                    End If
-                    dmat(1, 1) = ee1
-                    dmat(1, 2) = ee2
-                    dmat(1, 3) = 0
-                    dmat(2, 1) = ee2
-                    dmat(2, 2) = ee1
-                    dmat(2, 3) = 0
-                    dmat(3, 1) = 0
-                    dmat(3, 2) = 0
-                    dmat(3, 3) = ee3
+                    ' Plane stress is scaled by th; plane strain is taken per unit thickness.
+                    If th <> 0 Then area2 = area2 * th
+                    Call dmatrix(ff4, hh4, th, dmat)
                     For i = 1 To 3
                         For j = 1 To 8
                             rt(i, j) = 0
@@ -177,6 +123,80 @@ Partial Public Class Form1
                 Next
             Next
         Next
+    End Sub
+
+    ''' <summary>
+    ''' The strain-displacement matrix dlt of the element with corners (x1, y1) to (x4, y4) at the
+    ''' point (eta, zi) of its reference square, whose corners 1 to 4 lie at (-1, -1), (1, -1),
+    ''' (1, 1) and (-1, 1). uxx is -8 times the Jacobian there.
+    ''' </summary>
+    Private Sub bmatrix(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal x3 As Single, ByVal y3 As Single, ByVal x4 As Single, ByVal y4 As Single, ByVal eta As Single, ByVal zi As Single, ByVal dlt(,) As Single, ByRef uxx As Single)
+        Dim yy1, yy2, yy3, yy4, zz1, zz2, zz3, zz4 As Single
+        ' A collapsed element or coincident nodes give uxx = 0, and the divisions
+        ' below then fail.
+        uxx = ((x1 - x2) * (y3 - y4) - (x3 - x4) * (y1 - y2)) * eta + ((x1 - x4) * (y2 - y3) - (x2 - x3) * (y1 - y4)) * zi - ((x1 - x3) * (y2 - y4) - (x2 - x4) * (y1 - y3))
+        zz1 = ((y3 - y4) * eta + (y2 - y3) * zi - y2 + y4) / uxx
+        zz2 = (-(y3 - y4) * eta - (y1 - y4) * zi + y1 - y3) / uxx
+        zz3 = (-(y1 - y2) * eta + (y1 - y4) * zi + y2 - y4) / uxx
+        zz4 = ((y1 - y2) * eta - (y2 - y3) * zi - y1 + y3) / uxx
+        yy1 = (-(x3 - x4) * eta - (x2 - x3) * zi + x2 - x4) / uxx
+        yy2 = ((x3 - x4) * eta + (x1 - x4) * zi - x1 + x3) / uxx
+        yy3 = ((x1 - x2) * eta - (x1 - x4) * zi - x2 + x4) / uxx
+        yy4 = (-(x1 - x2) * eta + (x2 - x3) * zi + x1 - x3) / uxx
+        ' The rows are εx, εy and γxy; the columns alternate the x and y DOFs of the
+        ' four nodes in element order.
+        dlt(1, 1) = zz1
+        dlt(1, 2) = 0
+        dlt(1, 3) = zz2
+        dlt(1, 4) = 0
+        dlt(1, 5) = zz3
+        dlt(1, 6) = 0
+        dlt(1, 7) = zz4
+        dlt(1, 8) = 0
+        dlt(2, 1) = 0
+        dlt(2, 2) = yy1
+        dlt(2, 3) = 0
+        dlt(2, 4) = yy2
+        dlt(2, 5) = 0
+        dlt(2, 6) = yy3
+        dlt(2, 7) = 0
+        dlt(2, 8) = yy4
+        dlt(3, 1) = yy1
+        dlt(3, 2) = zz1
+        dlt(3, 3) = yy2
+        dlt(3, 4) = zz2
+        dlt(3, 5) = yy3
+        dlt(3, 6) = zz3
+        dlt(3, 7) = yy4
+        dlt(3, 8) = zz4
+    End Sub
+
+    ''' <summary>
+    ''' The elasticity matrix dmat of a material with Young's modulus ff4, Poisson's ratio hh4 and
+    ''' thickness th.
+    ''' </summary>
+    Private Sub dmatrix(ByVal ff4 As Single, ByVal hh4 As Single, ByVal th As Single, ByVal dmat(,) As Single)
+        Dim ee1, ee2, ee3 As Single
+        ' Nonzero th gives plane stress; zero th gives plane strain, where hh4 = 0.5 divides
+        ' by zero.
+        If th <> 0 Then
+            ee1 = ff4 / (1.0 - hh4 * hh4)
+            ee2 = ee1 * hh4
+            ee3 = 0.5 * ff4 / (1.0 + hh4)
+        Else
+            ee1 = ff4 * (1.0 - hh4) / ((1.0 + hh4) * (1.0 - 2.0 * hh4))
+            ee2 = ff4 * hh4 / ((1.0 + hh4) * (1.0 - 2.0 * hh4))
+            ee3 = 0.5 * ff4 / (1.0 + hh4)
+        End If
+        dmat(1, 1) = ee1
+        dmat(1, 2) = ee2
+        dmat(1, 3) = 0
+        dmat(2, 1) = ee2
+        dmat(2, 2) = ee1
+        dmat(2, 3) = 0
+        dmat(3, 1) = 0
+        dmat(3, 2) = 0
+        dmat(3, 3) = ee3
     End Sub
 
     ''' <summary>
@@ -275,6 +295,67 @@ Partial Public Class Form1
         Next
         For i = 1 To np2
             tu(i) = tf(i)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Nodal stresses from the solved displacements tu: σx, σy and τxy at each corner of each
+    ''' element from the same dlt and dmat as fmtk, averaged over the elements that share the node.
+    ''' stress(i, 1 to 4) hold σe (von Mises), σx, σy and τxy; vonmis, sigmax, sigmay and tauxy hold
+    ''' the same by node. In plane strain σz = ν(σx + σy) enters σe.
+    ''' </summary>
+    Private Sub stress1()
+        Dim dlt(4, 9), dmat(4, 4), ue(8), eps(3), sig(3), uxx, sz(npt) As Single
+        Dim nd(4), cnt(npt) As Integer
+        ' The corners 1 to 4 in the reference square of bmatrix.
+        Dim etac() As Single = {0, -1, 1, 1, -1}
+        Dim zic() As Single = {0, -1, -1, 1, 1}
+        For i = 1 To npt
+            For k = 2 To 4
+                stress(i, k) = 0
+            Next
+        Next
+        For iel = 1 To net
+            nd(1) = ii(iel)
+            nd(2) = jj(iel)
+            nd(3) = kk(iel)
+            nd(4) = ll(iel)
+            For k = 1 To 4
+                ue(2 * k - 1) = tu(2 * nd(k) - 1)
+                ue(2 * k) = tu(2 * nd(k))
+            Next
+            Call dmatrix(ee(mm(iel)), pp(mm(iel)), hh(mm(iel)), dmat)
+            For c = 1 To 4
+                Call bmatrix(xx(nd(1)), yy(nd(1)), xx(nd(2)), yy(nd(2)), xx(nd(3)), yy(nd(3)), xx(nd(4)), yy(nd(4)), etac(c), zic(c), dlt, uxx)
+                For i = 1 To 3
+                    eps(i) = 0
+                    For j = 1 To 8
+                        eps(i) = eps(i) + dlt(i, j) * ue(j)
+                    Next
+                Next
+                For i = 1 To 3
+                    sig(i) = 0
+                    For j = 1 To 3
+                        sig(i) = sig(i) + dmat(i, j) * eps(j)
+                    Next
+                    stress(nd(c), i + 1) = stress(nd(c), i + 1) + sig(i)
+                Next
+                If hh(mm(iel)) = 0 Then sz(nd(c)) = sz(nd(c)) + pp(mm(iel)) * (sig(1) + sig(2))
+                cnt(nd(c)) = cnt(nd(c)) + 1
+            Next
+        Next
+        For i = 1 To npt
+            If cnt(i) > 0 Then
+                For k = 2 To 4
+                    stress(i, k) = stress(i, k) / cnt(i)
+                Next
+                sz(i) = sz(i) / cnt(i)
+            End If
+            sigmax(i) = stress(i, 2)
+            sigmay(i) = stress(i, 3)
+            tauxy(i) = stress(i, 4)
+            vonmis(i) = Math.Sqrt(0.5 * ((sigmax(i) - sigmay(i)) ^ 2 + (sigmay(i) - sz(i)) ^ 2 + (sz(i) - sigmax(i)) ^ 2) + 3 * tauxy(i) ^ 2)
+            stress(i, 1) = vonmis(i)
         Next
     End Sub
 

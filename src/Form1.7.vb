@@ -5,6 +5,21 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' 読み込み (iremeshcode = 0) asks for a data file and copies it to femtemp; a cancelled dialog
+    ''' changes nothing. リメッシュ (iremeshcode = 1) leaves the refined model in femtemp. Either way
+    ''' femdatainput then reads and draws femtemp.
+    ''' </summary>
+    Sub dataread()
+        If iremeshcode = 0 Then
+            OpenFileDialog1.Filter = "データファイル(*.da?)|*.da?"
+            If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            FNAME = OpenFileDialog1.FileName
+            File.Copy(FNAME, Path.Combine(strCurDir, "femtemp"), True)
+        End If
+        Call femdatainput()
+    End Sub
+
     Sub femdatainput()
         ' femtemp is opened by a relative name, so the current directory must be set first. If the
         ' file is missing, nothing is read or drawn.
@@ -110,6 +125,8 @@ Partial Public Class Form1
                 ifix(2 * i1) = i3
                 tu(2 * i1 - 1) = x1
                 tu(2 * i1) = y1
+                uu(i1) = x1
+                vv(i1) = y1
                 ' ib lists the supported node numbers in input order, and ff lists the loaded node
                 ' numbers.
                 ib(i) = i1
@@ -129,7 +146,7 @@ Partial Public Class Form1
                 Next i
             End If
 
-            Input(1, c)
+            Input(1, NAME1)
             Dim iFiles(0) As Integer
             iFiles(0) = 1
             FileClose(iFiles)
