@@ -1,0 +1,120 @@
+Imports System.IO
+
+Public Class DataTests
+    Shared ReadOnly Example As String = Path.GetFullPath("../../../../examples/plate.dat")
+
+    ''' <summary>
+    ''' A 4 x 1 plate numbered along the bottom, then along the top: band width 2 * (6 + 1).
+    ''' </summary>
+    Const Rowwise As String = "10 , 1 , 4 , 0 , 0" & vbCrLf &
+        "1 , 0 , 0" & vbCrLf & "2 , 10 , 0" & vbCrLf & "3 , 20 , 0" & vbCrLf & "4 , 30 , 0" & vbCrLf & "5 , 40 , 0" & vbCrLf &
+        "6 , 0 , 10" & vbCrLf & "7 , 10 , 10" & vbCrLf & "8 , 20 , 10" & vbCrLf & "9 , 30 , 10" & vbCrLf & "10 , 40 , 10" & vbCrLf &
+        "1 , 1000 , 0.3 , 1" & vbCrLf &
+        "1 , 1 , 2 , 7 , 6 , 1" & vbCrLf & "2 , 2 , 3 , 8 , 7 , 1" & vbCrLf & "3 , 3 , 4 , 9 , 8 , 1" & vbCrLf & "4 , 4 , 5 , 10 , 9 , 1" & vbCrLf &
+        "rowwise" & vbCrLf
+
+    <Fact>
+    Sub ReadCopiesTheChosenFileToFemtempAndDrawsIt()
+        Form1.Show()
+        AnswerFile(Form1.OpenFileDialog1, Example)
+        Choose(Form1.読み込みToolStripMenuItem)
+        Assert.Equal(File.ReadAllText(Example), File.ReadAllText(WorkFile("femtemp")))
+        Assert.Contains("総節点数 = 15 , 総要素数 = 8", Form1.ToolStripStatusLabel1.Text)
+        Assert.True(Ink() > 0)
+        For Each item As ToolStripMenuItem In {Form1.ToolStripMenuItem3, Form1.実行ToolStripMenuItem, Form1.境界条件ToolStripMenuItem, Form1.表示VToolStripMenuItem}
+            Assert.True(item.Enabled, item.Text)
+        Next
+
+        ' A cancelled dialog keeps the model.
+        AnswerFile(Form1.OpenFileDialog1, Nothing)
+        Choose(Form1.読み込みToolStripMenuItem)
+        Assert.Equal(File.ReadAllText(Example), File.ReadAllText(WorkFile("femtemp")))
+        Assert.Contains("総節点数 = 15 , 総要素数 = 8", Form1.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Sub SaveWritesWhatReadReadsBack()
+        Open(Plate(2, 1, 20, -10, "1000 , 0.3 , 1", {"1 , 1 , 0.5 , 1 , 0", "2 , 1 , 0 , 0 , 0"}, {"6 , 3 , -4"}))
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-saved.dat")
+        File.Delete(saved)
+        File.Delete(saved & "2")
+        AnswerFile(Form1.SaveFileDialog1, saved)
+        Choose(Form1.ToolStripMenuItem3)
+        Dim lines As String() = File.ReadAllLines(saved)
+        Assert.Equal("1 , 1 , 0.5 , 1 , 0", lines(10))
+        Assert.Equal("6 , 3 , -4", lines(12))
+        Assert.Equal("test plate", lines(13))
+
+        Open(File.ReadAllText(saved))
+        AnswerFile(Form1.SaveFileDialog1, saved & "2")
+        Choose(Form1.ToolStripMenuItem3)
+        Assert.Equal(lines, File.ReadAllLines(saved & "2"))
+    End Sub
+
+    <Fact>
+    Sub RestartTakesUpFemtempAfterANewStart()
+        Restart()
+        File.WriteAllText(WorkFile("femtemp"), Tension())
+        Choose(Form1.リスタートToolStripMenuItem)
+        Assert.Contains("総節点数 = 6 , 総要素数 = 2", Form1.ToolStripStatusLabel1.Text)
+        Choose(Form1.実行ToolStripMenuItem)
+        Assert.Equal(0.02, Displacements()(5)(0), 4)
+    End Sub
+
+    <Fact>
+    Sub RenumberingNarrowsTheBandWidth()
+        Restart()
+        Open(Rowwise)
+        Assert.Contains("バンド幅 = 14", Form1.ToolStripStatusLabel1.Text)
+        Choose(Form1.要素番号節点番号非表示ToolStripMenuItem)
+        Assert.Contains("バンド幅 = 8", Form1.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Sub RenumberingKeepsANumberingItCannotImprove()
+        Restart()
+        Open(Plate(1, 1, 10, 10, "1000 , 0.3 , 1", {}, {}))
+        Choose(Form1.要素番号節点番号表示ToolStripMenuItem)
+        Assert.Contains("総節点数 = 4 , 総要素数 = 1 , バンド幅 = 8", Form1.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Sub RedrawsWithAndWithoutNumbersAndZoomsByTwoClicks()
+        Open(Tension())
+        Choose(Form1.ToolStripMenuItem1)
+        Dim plain As Integer = Ink()
+        Choose(Form1.ToolStripMenuItem2)
+        Dim numbered As Integer = Ink()
+        Assert.True(numbered > plain)
+
+        Choose(Form1.ズームZToolStripMenuItem)
+        Pick(0.05, 0.05, 0.3, 0.95)
+        Dim zoomed As Integer = Ink()
+        Assert.NotEqual(numbered, zoomed)
+        Choose(Form1.番号なしToolStripMenuItem)
+        Assert.Equal(plain, Ink())
+        Choose(Form1.番号ありToolStripMenuItem)
+        Assert.Equal(numbered, Ink())
+
+        Form1.PictureBox1.Image = Nothing
+        Choose(Form1.再描画ToolStripMenuItem)
+        Assert.Equal(numbered, Ink())
+    End Sub
+
+    <Fact>
+    Sub CopyLeavesThePictureOnTheClipboard()
+        Open(Tension())
+        Clipboard.SetText("text")
+        Choose(Form1.コピーToolStripMenuItem)
+        Assert.True(Clipboard.ContainsImage())
+    End Sub
+
+    <Fact>
+    Sub NodesOutOfOrderAreReported()
+        Dim texts As New List(Of String)
+        AnswerMessage(texts)
+        AnswerMessage(texts)
+        Open(Tension().Replace(vbCrLf & "2 , 0 , 10" & vbCrLf & "3 , 10 , 0" & vbCrLf, vbCrLf & "3 , 10 , 0" & vbCrLf & "2 , 0 , 10" & vbCrLf))
+        Assert.Equal("節点データエラー  節点No= 3", texts(0))
+    End Sub
+End Class
