@@ -1,7 +1,6 @@
 Imports System.IO
 
 Public Class DataTests
-    Shared ReadOnly Example As String = Path.GetFullPath("../../../../examples/plate.dat")
 
     ''' <summary>
     ''' A 4 x 1 plate numbered along the bottom, then along the top: band width 2 * (6 + 1).

@@ -9,6 +9,7 @@ Imports System.Reflection
 ''' dialogs answered while they wait, and clicks on its picture.
 ''' </summary>
 Module Driver
+    Public ReadOnly Example As String = Path.GetFullPath("../../../../examples/plate.dat")
     Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     ''' <summary>
@@ -137,15 +138,15 @@ Module Driver
     End Sub
 
     ''' <summary>
-    ''' The number of pixels of the picture that are not white.
+    ''' The number of pixels of the picture that are not white, or that match.
     ''' </summary>
-    Function Ink() As Integer
+    Function Ink(Optional ByVal match As Func(Of Color, Boolean) = Nothing) As Integer
         Dim bmp As New Bitmap(Form1.PictureBox1.Image)
         Dim data = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
         Dim pixels(bmp.Width * bmp.Height - 1) As Integer
         Runtime.InteropServices.Marshal.Copy(data.Scan0, pixels, 0, pixels.Length)
         bmp.UnlockBits(data)
-        Return pixels.Count(Function(p) p <> Color.White.ToArgb())
+        Return pixels.Count(Function(p) If(match Is Nothing, p <> Color.White.ToArgb(), match(Color.FromArgb(p))))
     End Function
 
     Function WorkFile(ByVal name As String) As String
@@ -168,6 +169,10 @@ Module Driver
             i += 1
         Loop
         Return rows
+    End Function
+
+    Function Status() As String
+        Return Form1.ToolStripStatusLabel1.Text
     End Function
 
     Function Displacements() As Dictionary(Of Integer, Double())
