@@ -41,30 +41,15 @@ Public Class Form5
             Input(1, x(k))
             Input(1, y(k))
         Next
-        Dim mat(nm, 3) As String
-        For k = 1 To nm
-            For a = 0 To 3
-                Input(1, mat(k, a))
-            Next
-        Next
+        Dim mat As String(,) = fields(nm, 4)
         Dim c(net, 5) As Integer
         For e = 1 To net
             For a = 0 To 5
                 Input(1, c(e, a))
             Next
         Next
-        Dim bc(nb, 4) As String
-        For k = 1 To nb
-            For a = 0 To 4
-                Input(1, bc(k, a))
-            Next
-        Next
-        Dim ld(nf, 2) As String
-        For k = 1 To nf
-            For a = 0 To 2
-                Input(1, ld(k, a))
-            Next
-        Next
+        Dim bc As String(,) = fields(nb, 5)
+        Dim ld As String(,) = fields(nf, 3)
         If Not EOF(1) Then Input(1, title)
         FileClose(1)
 
@@ -117,6 +102,17 @@ Public Class Form5
         PrintLine(2, title)
         FileClose(2)
     End Sub
+
+    ' The next rows lines of count fields each in femtemp, as written.
+    Private Function fields(ByVal rows As Integer, ByVal count As Integer) As String(,)
+        Dim f(rows, count - 1) As String
+        For k = 1 To rows
+            For a = 0 To count - 1
+                Input(1, f(k, a))
+            Next
+        Next
+        Return f
+    End Function
 
     ''' <summary>
     ''' A name for grid point (a, b) of element e that every element sharing the point gives it too:
