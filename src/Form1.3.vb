@@ -420,6 +420,29 @@ Partial Public Class Form1
             yy(j) = ymbmem(j)
         Next
 
+        ' Supports and loads move to the new numbers of their nodes in the same way.
+        For k = 1 To nb
+            ib(k) = jnt(ib(k))
+        Next
+        For k = 1 To nf
+            ff(k) = jnt(ff(k))
+        Next
+        Dim uumem(npt) As Object, vvmem(npt) As Object, ifixmem(2 * npt) As Object, tf1mem(2 * npt) As Single, tumem(2 * npt) As Single
+        For j = 1 To npt
+            uumem(jnt(j)) = uu(j)
+            vvmem(jnt(j)) = vv(j)
+            For d = 0 To 1
+                ifixmem(2 * jnt(j) - d) = ifix(2 * j - d)
+                tf1mem(2 * jnt(j) - d) = tf1(2 * j - d)
+                tumem(2 * jnt(j) - d) = tu(2 * j - d)
+            Next
+        Next
+        Array.Copy(uumem, 1, uu, 1, npt)
+        Array.Copy(vvmem, 1, vv, 1, npt)
+        Array.Copy(ifixmem, 1, ifix, 1, 2 * npt)
+        Array.Copy(tf1mem, 1, tf1, 1, 2 * npt)
+        Array.Copy(tumem, 1, tu, 1, 2 * npt)
+
         Call draw1()
 
 

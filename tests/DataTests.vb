@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 
 Public Class DataTests
 
@@ -75,6 +76,41 @@ Public Class DataTests
         Open(Plate(1, 1, 10, 10, "1000 , 0.3 , 1", {}, {}))
         Choose(Form1.要素番号節点番号表示ToolStripMenuItem)
         Assert.Contains("総節点数 = 4 , 総要素数 = 1 , バンド幅 = 8", Form1.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Sub RenumberingTakesTheSupportsAndLoadsAlong()
+        ' A 40 x 10 cantilever of 4 x 2 elements numbered along its rows of 5, clamped at x = 0 and
+        ' pulled down at x = 40, must bend as the same plate numbered up its columns.
+        Dim rows As New List(Of String) From {"15 , 1 , 8 , 3 , 3"}
+        For n = 0 To 14
+            rows.Add(String.Format("{0} , {1} , {2}", n + 1, 10 * (n Mod 5), 5 * (n \ 5)))
+        Next
+        rows.Add("1 , 1000 , 0.3 , 1")
+        For m = 0 To 7
+            Dim n As Integer = m + m \ 4 + 1
+            rows.Add(String.Format("{0} , {1} , {2} , {3} , {4} , 1", m + 1, n, n + 1, n + 6, n + 5))
+        Next
+        rows.AddRange({"1 , 1 , 0 , 1 , 0", "6 , 1 , 0 , 1 , 0", "11 , 1 , 0 , 1 , 0", "5 , 0 , -1", "10 , 0 , -1", "15 , 0 , -1", "rows"})
+        Restart()
+        Open(Plate(4, 2, 40, 10, "1000 , 0.3 , 1", {"1 , 1 , 0 , 1 , 0", "2 , 1 , 0 , 1 , 0", "3 , 1 , 0 , 1 , 0"}, {"13 , 0 , -1", "14 , 0 , -1", "15 , 0 , -1"}))
+        Choose(Form1.実行ToolStripMenuItem)
+        Dim tip As Double = Displacements().Values.Min(Function(uv) uv(1))
+
+        Open(String.Join(vbCrLf, rows) & vbCrLf)
+        Choose(Form1.要素番号節点番号表示ToolStripMenuItem)
+        Assert.Contains("バンド幅 = 12", Status())
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-renumbered.dat")
+        File.Delete(saved)
+        AnswerFile(Form1.SaveFileDialog1, saved)
+        Choose(Form1.ToolStripMenuItem3)
+        Dim lines As String() = File.ReadAllLines(saved)
+        For i = 25 To 30
+            Dim node As Integer = CInt(lines(i).Split(","c)(0))
+            Assert.Equal(If(i < 28, 0.0, 40.0), Double.Parse(lines(node).Split(","c)(1), CultureInfo.InvariantCulture))
+        Next
+        Choose(Form1.実行ToolStripMenuItem)
+        Assert.Equal(tip, Displacements().Values.Min(Function(uv) uv(1)), 4)
     End Sub
 
     <Fact>
