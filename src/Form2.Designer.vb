@@ -25,14 +25,14 @@ Partial Class Form2
         '
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(90, 15)
+        Me.Label1.AutoSize = True
         Me.Label1.Text = "X方向荷重"
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(20, 53)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(90, 15)
+        Me.Label2.AutoSize = True
         Me.Label2.Text = "Y方向荷重"
         '
         'TextBox1

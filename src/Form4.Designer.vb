@@ -29,28 +29,28 @@ Partial Class Form4
         '
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(130, 15)
+        Me.Label1.AutoSize = True
         Me.Label1.Text = "材料番号"
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(20, 53)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(130, 15)
+        Me.Label2.AutoSize = True
         Me.Label2.Text = "ヤング率"
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(20, 83)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(130, 15)
+        Me.Label3.AutoSize = True
         Me.Label3.Text = "ポアソン比"
         '
         'Label4
         '
         Me.Label4.Location = New System.Drawing.Point(20, 113)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(130, 15)
+        Me.Label4.AutoSize = True
         Me.Label4.Text = "板厚 (0:平面ひずみ)"
         '
         'TextBox1

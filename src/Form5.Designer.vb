@@ -23,7 +23,7 @@ Partial Class Form5
         '
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(120, 15)
+        Me.Label1.AutoSize = True
         Me.Label1.Text = "分割数 (2以上)"
         '
         'TextBox1
