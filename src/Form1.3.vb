@@ -289,8 +289,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Builds node adjacency from the element corners. jt stores corner n of element m at
-    ''' jt(mxnd*(n-1)+m). Each node has 8 slots in memjt, starting at (node-1)*8+1, and jmem counts
-    ''' the ones used. So a node may have at most 8 distinct neighbours.
+    ''' jt(mxnd*(n-1)+m). Each node has mxjoin slots in memjt, starting at (node-1)*mxjoin+1, and
+    ''' jmem counts the ones used. So a node may have at most mxjoin distinct neighbours.
     ''' </summary>
     Private Sub setup()
         Dim nodiff As Integer, it As Integer, nojoin As Integer, l As Integer
@@ -314,7 +314,7 @@ Partial Public Class Form1
                 nodiff = jt(mxnd * (n - 1) + m)
                 ' A corner numbered 0 ends the corner list for that element.
                 If nodiff = 0 Then Exit For
-                it = (nodiff - 1) * 8
+                it = (nodiff - 1) * mxjoin
                 For k = 1 To 4
                     If k <> n Then
                         nojoin = jt(mxnd * (k - 1) + m)
@@ -369,7 +369,7 @@ Partial Public Class Form1
             nj = 1
 300:        l = jmem(numo(n))
             If l <> 0 Then
-                iand = (numo(n) - 1) * 8
+                iand = (numo(n) - 1) * mxjoin
                 For k = 1 To l
                     l1 = memjt(iand + k)
                     ' A numn value of 0 means the node has not been numbered yet in this pass.
@@ -389,6 +389,9 @@ Partial Public Class Form1
                 If nj = npt Then GoTo 330  '  *** 完了 ***
             End If
             n = n + 1
+            ' Every numbered node is expanded and some are left over: the mesh is in parts that
+            ' this start cannot reach, so it is given up.
+            If n > nj Then GoTo 340
             GoTo 300
 330:        idiffold = j
             For jk = 1 To npt
@@ -464,7 +467,7 @@ Partial Public Class Form1
             For n = 1 To 4
                 nodiff = jt(mxnd * (n - 1) + m)
                 If nodiff = 0 Then Exit For
-                it = (nodiff - 1) * 8
+                it = (nodiff - 1) * mxjoin
                 For k = 1 To 4
                     If k <> n Then
                         nojoin = jt(mxnd * (k - 1) + m)

@@ -19,6 +19,11 @@ Partial Public Class Form1
     ''' literal, so changing mxnd does not change them.
     ''' </summary>
     Const mxnd As Integer = 20000, mxnd4 As Integer = 80000, mxnd8 As Integer = 160000
+    ''' <summary>
+    ''' The slots for the neighbours of one node in memjt. A node shared by n elements has up to
+    ''' 2n + 1 neighbours, so 16 slots serve nodes of up to seven elements.
+    ''' </summary>
+    Const mxjoin As Integer = 16
     Dim nep(mxnd) As Integer
     Dim XE(mxnd), YE(mxnd) As Single
     Dim xx(mxnd), yy(mxnd) As Single
@@ -82,7 +87,7 @@ Partial Public Class Form1
     Dim myfont2 As New Font("Century", 7)
     Dim npt, net, nm, np2 As Integer
     Dim jt(mxnd4) As Integer
-    Dim memjt(mxnd8) As Integer
+    Dim memjt(mxjoin * mxnd) As Integer
     Dim jmem(mxnd) As Integer
     Dim jnt(mxnd) As Object
     Dim idiff As Integer

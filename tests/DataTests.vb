@@ -79,6 +79,30 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Sub RenumberingSeesEveryNeighbourOfANodeOfFiveElements()
+        ' Five elements around node 5, which has ten neighbours, numbered with a band width of 16
+        ' that the renumbering does not better.
+        Dim numbers As Integer() = {5, 10, 9, 2, 1, 7, 4, 6, 3, 8, 11}
+        Dim rows(17) As String
+        rows(0) = "11 , 1 , 5 , 0 , 0"
+        For i = 0 To 10
+            ' The centre, then five nodes at radius 10 and five between them at radius 13.
+            Dim r As Double = If(i = 0, 0, If(i <= 5, 10, 13))
+            Dim a As Double = Math.PI / 5 * (2 * ((i - 1) Mod 5) + If(i > 5, 1, 0))
+            rows(numbers(i)) = String.Format(CultureInfo.InvariantCulture, "{0} , {1:0.0000} , {2:0.0000}", numbers(i), r * Math.Cos(a), r * Math.Sin(a))
+        Next
+        rows(12) = "1 , 1000 , 0.3 , 1"
+        For k = 0 To 4
+            rows(13 + k) = String.Format("{0} , {1} , {2} , {3} , {4} , 1", k + 1, numbers(0), numbers(1 + k), numbers(6 + k), numbers(1 + (k + 1) Mod 5))
+        Next
+        Restart()
+        Open(String.Join(vbCrLf, rows) & vbCrLf & "fan" & vbCrLf)
+        Assert.Contains("バンド幅 = 16", Status())
+        Choose(Form1.要素番号節点番号非表示ToolStripMenuItem)
+        Assert.Contains("バンド幅 = 16", Status())
+    End Sub
+
+    <Fact>
     Sub RenumberingTakesTheSupportsAndLoadsAlong()
         ' A 40 x 10 cantilever of 4 x 2 elements numbered along its rows of 5, clamped at x = 0 and
         ' pulled down at x = 40, must bend as the same plate numbered up its columns.
