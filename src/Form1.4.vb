@@ -308,9 +308,11 @@ Partial Public Class Form1
     ''' <summary>
     ''' Fits the dragged rectangle into 6%–86% of the box width and 8%–88% of its height. Example:
     ''' width 1000 and model x from 0 to 10 give sx = (860 - 60) / 10 = 80 and xoff = 60. A
-    ''' zero-width or zero-height drag makes x4 - x3 or y3 - y4 zero and divides by it.
+    ''' zero-width or zero-height drag takes its scale from the other side; two clicks on one spot
+    ''' keep the view as it is.
     ''' </summary>
     Public Sub zooming(ByVal x, ByVal y, ByVal w, ByVal h)
+        If w = 0 And h = 0 Then Exit Sub
         Dim x3, x4, x5, y3, y4, y5, dx0, dy0, dx1, dy1 As Single
         Dim cx As Single
         Dim x1 As Single = x + w

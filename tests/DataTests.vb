@@ -158,6 +158,12 @@ Public Class DataTests
         Form1.PictureBox1.Image = Nothing
         Choose(Form1.再描画ToolStripMenuItem)
         Assert.Equal(numbered, Ink())
+
+        ' Two clicks on one spot pick no rectangle, and the view stays.
+        Choose(Form1.ズームZToolStripMenuItem)
+        ClickPicture(0.5, 0.5)
+        ClickPicture(0.5, 0.5)
+        Assert.Equal(numbered, Ink())
     End Sub
 
     <Fact>
