@@ -409,7 +409,7 @@ Partial Public Class Form1
         Print(1, "        ====== 材  料  デ  ー  タ ======" & vbCrLf)
         Print(1, "材料番号    ヤング率    ポアソン比    板  厚" & vbCrLf)
         For i = 1 To nm
-            Print(1, mm(i), Space(3) & ee(i), pp(i), hh(i), vbCrLf)
+            Print(1, i, Space(3) & ee(i), pp(i), hh(i), vbCrLf)
         Next i
         Print(1, vbCrLf)
         Print(1, vbCrLf)

@@ -21,6 +21,15 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Sub TheReportListsEachMaterialUnderItsOwnNumber()
+        Open(Plate(2, 1, 20, 10, "1000 , 0.3 , 1" & vbCrLf & "2 , 500 , 0.25 , 2", {"1 , 1 , 0 , 1 , 0"}, {}).Replace("6 , 1 ,", "6 , 2 ,"))
+        Choose(Form1.実行ToolStripMenuItem)
+        Dim materials = Report("ヤング率", 4)
+        Assert.Equal({1, 2}, materials.Keys)
+        Assert.Equal(500, materials(2)(0))
+    End Sub
+
+    <Fact>
     Sub ABilinearDisplacementGivesTheExactStressAtEachCorner()
         ' u = c x y, v = 0 on a 2 x 1 element with E = 1000, ν = 0.25, c = 0.001:
         ' σx = E c y / (1 - ν²), σy = ν σx, τxy = E c x / (2 (1 + ν)).
