@@ -205,13 +205,14 @@ Partial Public Class Form1
             xx(i) = x5
             yy(i) = y5
 
-            If xx(i1) > xmax Then xmax = xx(i1)
-            If yy(i1) > ymax Then ymax = yy(i1)
-            If xx(i1) < xmin Then xmin = xx(i1)
-            If yy(i1) < ymin Then ymin = yy(i1)
+            ' The extents start from the first node, not from zero or the last file's.
+            If i = 1 Or xx(i1) > xmax Then xmax = xx(i1)
+            If i = 1 Or yy(i1) > ymax Then ymax = yy(i1)
+            If i = 1 Or xx(i1) < xmin Then xmin = xx(i1)
+            If i = 1 Or yy(i1) < ymin Then ymin = yy(i1)
             ' Node numbers must run 1..npt in file order. A mismatch halts the run.
             If i <> i1 Then
-                MessageBox.Show("節点データエラー  節点No= " & iel)
+                MessageBox.Show("節点データエラー  節点No= " & i1)
                 Stop
             End If
         Next i
@@ -270,12 +271,15 @@ Partial Public Class Form1
             Input(1, i3)
             Input(1, qqq1)
 
-            ib(i) = i2
+            ib(i) = i1
             ' Constraint card fields are node, x flag, x value, y flag, y value.
             ifix(2 * i1 - 1) = i2
             ifix(2 * i1) = i3
             tu(2 * i1 - 1) = ppp1
             tu(2 * i1) = qqq1
+            ' femanal takes the prescribed values from uu and vv.
+            uu(i1) = ppp1
+            vv(i1) = qqq1
         Next
 
         If nf <> 0 Then
