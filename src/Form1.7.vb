@@ -35,121 +35,125 @@ Partial Public Class Form1
 
             'データファイルの開閉
             FileOpen(1, "femtemp", OpenMode.Input)
-            '材料データ、節点データ、境界条件を入力
-            Input(1, npt)
-            Input(1, nm)
-            Input(1, net)
-            Input(1, nb)
-            Input(1, nf)
-            ' Each node has two degrees of freedom: node k uses 2k-1 for x and 2k for y. Arrays
-            ' start at index 1, so they must be sized to at least np2+1.
-            np2 = 2 * npt
+            Try
+                '材料データ、節点データ、境界条件を入力
+                Input(1, npt)
+                Input(1, nm)
+                Input(1, net)
+                Input(1, nb)
+                Input(1, nf)
+                ' Each node has two degrees of freedom: node k uses 2k-1 for x and 2k for y. Arrays
+                ' start at index 1, so they must be sized to at least np2+1.
+                np2 = 2 * npt
 
-            For i = 1 To np2
-                tf(i) = 0.0
-                ifix(i) = 0
-                tu(i) = 0.0
-                tf1(i) = 0.0
-            Next i
-
-            For k = 1 To npt
-                xx(k) = 0.0
-                yy(k) = 0.0
-                ee(k) = 0.0
-                mm(k) = 0
-                pp(k) = 0.0
-                hh(k) = 0.0
-            Next k
-
-            '節点番号、座標の入力
-            For i = 1 To npt
-                Input(1, k)
-                Input(1, x1)
-                Input(1, y1)
-                xx(i) = x1
-                yy(i) = y1
-
-                If xx(k) > xmax Then xmax = xx(k)
-                If yy(k) > ymax Then ymax = yy(k)
-                If xx(k) < xmin Then xmin = xx(k)
-                If yy(k) < ymin Then ymin = yy(k)
-                If i <> k Then
-                    MessageBox.Show("節点データエラー  節点No= " & k)
-                    Stop
-                End If
-            Next i
-            dxy = Math.Abs(xmax - xmin)
-            If Math.Abs(ymax - ymin) > dxy Then dxy = Math.Abs(ymax - ymin)
-
-            '材料番号、弾性定数の入力****************************
-            For i = 1 To nm
-                Input(1, mm(i))
-                Input(1, ee(i))
-                Input(1, pp(i))
-                Input(1, hh(i))
-                j = mm(i)
-                If j <> i Then
-                    MessageBox.Show(" 材 料データエラー !! --順序がおかしい ??-- ")
-                    Stop
-                End If
-            Next i
-            '（番号、節点番号(4個)、要素内材料番号) *******************************************************************
-            For i = 1 To net
-                Input(1, m)
-                Input(1, i1)
-                Input(1, i2)
-                Input(1, i3)
-                Input(1, i4)
-                ' From here mm holds each element's material number, replacing the material
-                ' numbers read above.
-                Input(1, mm(i))
-                ' Elements must come in order 1..net, so m always equals i when the check passes.
-                ii(m) = i1
-                jj(m) = i2
-                kk(m) = i3
-                ll(m) = i4
-                If i <> m Then
-                    MessageBox.Show(" 要素データエラー !! 順序がおかしい ?? ")
-                    Stop
-                End If
-            Next i
-            '（節点番号、 拘束状態、拘束量）＊全ての境界条件は、ここに表わす*********************************
-            For i = 1 To nb
-                Input(1, i1)
-                Input(1, i2)
-                Input(1, x1)
-                Input(1, i3)
-                Input(1, y1)
-
-                ifix(2 * i1 - 1) = i2
-                ifix(2 * i1) = i3
-                tu(2 * i1 - 1) = x1
-                tu(2 * i1) = y1
-                uu(i1) = x1
-                vv(i1) = y1
-                ' ib lists the supported node numbers in input order, and ff lists the loaded node
-                ' numbers.
-                ib(i) = i1
-            Next i
-
-            '（節点番号、集中荷重、集中荷重）＊全ての集中荷重はここに表わす********************************
-            If nf <> 0 Then
-                For i = 1 To nf
-                    Input(1, i1)
-                    Input(1, fx)
-                    Input(1, fy)
-
-                    ff(i) = i1
-
-                    tf1(2 * i1 - 1) = fx
-                    tf1(2 * i1) = fy
+                For i = 1 To np2
+                    tf(i) = 0.0
+                    ifix(i) = 0
+                    tu(i) = 0.0
+                    tf1(i) = 0.0
                 Next i
-            End If
 
-            Input(1, NAME1)
-            Dim iFiles(0) As Integer
-            iFiles(0) = 1
-            FileClose(iFiles)
+                For k = 1 To npt
+                    xx(k) = 0.0
+                    yy(k) = 0.0
+                    ee(k) = 0.0
+                    mm(k) = 0
+                    pp(k) = 0.0
+                    hh(k) = 0.0
+                Next k
+
+                '節点番号、座標の入力
+                For i = 1 To npt
+                    Input(1, k)
+                    Input(1, x1)
+                    Input(1, y1)
+                    xx(i) = x1
+                    yy(i) = y1
+
+                    If xx(k) > xmax Then xmax = xx(k)
+                    If yy(k) > ymax Then ymax = yy(k)
+                    If xx(k) < xmin Then xmin = xx(k)
+                    If yy(k) < ymin Then ymin = yy(k)
+                    If i <> k Then
+                        MessageBox.Show("節点データエラー  節点No= " & k)
+                        Stop
+                    End If
+                Next i
+                dxy = Math.Abs(xmax - xmin)
+                If Math.Abs(ymax - ymin) > dxy Then dxy = Math.Abs(ymax - ymin)
+
+                '材料番号、弾性定数の入力****************************
+                For i = 1 To nm
+                    Input(1, mm(i))
+                    Input(1, ee(i))
+                    Input(1, pp(i))
+                    Input(1, hh(i))
+                    j = mm(i)
+                    If j <> i Then
+                        MessageBox.Show(" 材 料データエラー !! --順序がおかしい ??-- ")
+                        Stop
+                    End If
+                Next i
+                '（番号、節点番号(4個)、要素内材料番号) *******************************************************************
+                For i = 1 To net
+                    Input(1, m)
+                    Input(1, i1)
+                    Input(1, i2)
+                    Input(1, i3)
+                    Input(1, i4)
+                    ' From here mm holds each element's material number, replacing the material
+                    ' numbers read above.
+                    Input(1, mm(i))
+                    ' Elements must come in order 1..net, so m always equals i when the check passes.
+                    ii(m) = i1
+                    jj(m) = i2
+                    kk(m) = i3
+                    ll(m) = i4
+                    If i <> m Then
+                        MessageBox.Show(" 要素データエラー !! 順序がおかしい ?? ")
+                        Stop
+                    End If
+                Next i
+                '（節点番号、 拘束状態、拘束量）＊全ての境界条件は、ここに表わす*********************************
+                For i = 1 To nb
+                    Input(1, i1)
+                    Input(1, i2)
+                    Input(1, x1)
+                    Input(1, i3)
+                    Input(1, y1)
+
+                    ifix(2 * i1 - 1) = i2
+                    ifix(2 * i1) = i3
+                    tu(2 * i1 - 1) = x1
+                    tu(2 * i1) = y1
+                    uu(i1) = x1
+                    vv(i1) = y1
+                    ' ib lists the supported node numbers in input order, and ff lists the loaded node
+                    ' numbers.
+                    ib(i) = i1
+                Next i
+
+                '（節点番号、集中荷重、集中荷重）＊全ての集中荷重はここに表わす********************************
+                If nf <> 0 Then
+                    For i = 1 To nf
+                        Input(1, i1)
+                        Input(1, fx)
+                        Input(1, fy)
+
+                        ff(i) = i1
+
+                        tf1(2 * i1 - 1) = fx
+                        tf1(2 * i1) = fy
+                    Next i
+                End If
+
+                Input(1, NAME1)
+            Finally
+                ' A file that stops part way is still closed, so that the next read can open it.
+                Dim iFiles(0) As Integer
+                iFiles(0) = 1
+                FileClose(iFiles)
+            End Try
 
             ' The drawing area spans 6%–86% of the width and 8%–88% of the height. For a width of
             ' 500 that is x=30 to 430.
@@ -175,6 +179,8 @@ Partial Public Class Form1
                 If xx(i) < xmin Then xmin = xx(i)
                 If yy(i) < ymin Then ymin = yy(i)
             Next i
+            If ymax - ymin = 0 Then ymax = ymin + 0.0001
+            If xmax - xmin = 0 Then xmax = xmin + 0.0001
             ' Screen x = sx*x + xoff, which maps xmin to xg1 and xmax to xg2. Screen y uses a
             ' negative sy, so ymax maps to the upper edge yg1.
             sx = (xg2 - xg1) / (xmax - xmin)
@@ -185,8 +191,6 @@ Partial Public Class Form1
             If Math.Abs(ymax - ymin) > dxy Then dxy = Math.Abs(ymax - ymin)
 
 
-            If ymax - ymin = 0 Then ymax = ymin + 0.0001
-            If xmax - xmin = 0 Then xmax = xmin + 0.0001
             ' Save the fitted scales and offsets before the aspect correction changes them.
             sx0 = sx
             sy0 = sy
