@@ -127,9 +127,11 @@ Partial Public Class Form1
 
         End If
 
-        ' A new bitmap sized to the current PictureBox is made on every redraw.
+        ' A new bitmap sized to the current PictureBox is made on every redraw. The old bitmap
+        ' is kept, as コピー may have left it on the clipboard; its Graphics is released.
         bmp = New Bitmap(PictureBox1.Width, PictureBox1.Height)
         PictureBox1.Image = bmp
+        If g IsNot Nothing Then g.Dispose()
         g = Graphics.FromImage(PictureBox1.Image)
         Dim ppen As New Pen(Color.Black, 1.5)
         g.Clear(Color.White)
@@ -229,6 +231,8 @@ Partial Public Class Form1
             i2 = ifix(2 * ib(m))
             Call drawfixmark(x1, y1, i1, i2)
         Next
+        ppen.Dispose()
+        ppen2.Dispose()
         Call bandwidth()
         ToolStripStatusLabel1.Text = "( 総節点数 = " & npt & " , 総要素数 = " & net & " , バンド幅 = " & ibandwidth & " )"
     End Sub

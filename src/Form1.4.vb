@@ -71,6 +71,7 @@ Partial Public Class Form1
         Dim x6, y6 As Single
         bmp = New Bitmap(PictureBox1.Width, PictureBox1.Height)
         PictureBox1.Image = bmp
+        If g IsNot Nothing Then g.Dispose()
         g = Graphics.FromImage(PictureBox1.Image)
         draw1()
         Dim xl As Single = 0.0035 * PictureBox1.Width

@@ -402,6 +402,7 @@ Partial Public Class Form1
             g.DrawLine(Depen, xx4, yy4, xx1, yy1)
         Next i
 
+        Depen.Dispose()
         ToolStripStatusLabel1.Text = " ■最大変位 = " & r & " (節点番号 " & imax & " , " & dir & " 方向)"
 
     End Sub
@@ -459,7 +460,9 @@ Partial Public Class Form1
                 If pass = 1 Then
                     t = 0
                     If smax > smin Then t = ((sv(nd(0)) + sv(nd(1)) + sv(nd(2)) + sv(nd(3))) / 4 - smin) / (smax - smin)
-                    g.FillPolygon(New SolidBrush(Color.FromArgb(CInt(255 * t), 0, CInt(255 * (1 - t)))), pt)
+                    Using fill As New SolidBrush(Color.FromArgb(CInt(255 * t), 0, CInt(255 * (1 - t))))
+                        g.FillPolygon(fill, pt)
+                    End Using
                 Else
                     g.DrawPolygon(Pens.Black, pt)
                 End If

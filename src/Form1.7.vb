@@ -163,9 +163,11 @@ Partial Public Class Form1
             yg2 = 0.88 * PictureBox1.Height
             bmp = New Bitmap(PictureBox1.Width, PictureBox1.Height)
             PictureBox1.Image = bmp
+            If g IsNot Nothing Then g.Dispose()
             g = Graphics.FromImage(PictureBox1.Image)
             Dim p As New Pen(Color.Black, 1.5)
             g.Clear(Color.White)
+            p.Dispose()
 
             ' Take the extents from node 1, so the fit covers only the mesh and not the origin.
             xmin = xx(1)
