@@ -39,6 +39,12 @@ Public Class DialogTests
                          End Sub)
         Choose(Form1.荷重条件ToolStripMenuItem)
         Pick(0.8, 0.01, 0.99, 0.99)
+        ' 保存 writes the loads as they were set.
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-loads.dat")
+        File.Delete(saved)
+        AnswerFile(Form1.SaveFileDialog1, saved)
+        Choose(Form1.ToolStripMenuItem3)
+        Assert.Equal({"5 , 5 , 0", "6 , 5 , 0"}, File.ReadAllLines(saved).Skip(13).Take(2))
 
         Choose(Form1.実行ToolStripMenuItem)
         Dim uv = Displacements()
