@@ -219,6 +219,9 @@ Partial Public Class Form1
             bccode(j) = 0
             ifix(2 * j - 1) = 0
             ifix(2 * j) = 0
+            ' The report lists every node whose load in tf1 is not zero.
+            tf1(2 * j - 1) = 0
+            tf1(2 * j) = 0
         Next j
         nf = 0
         nb = 0

@@ -73,6 +73,17 @@ Public Class DialogTests
         AnswerFile(Form1.SaveFileDialog1, saved)
         Choose(Form1.ToolStripMenuItem3)
         Assert.Equal({"6", "1", "2", "0", "0"}, File.ReadAllLines(saved)(0).Split(","c).Select(Function(s) s.Trim()))
+
+        ' The report lists only the loads set after the reset.
+        SetSupport(True, True, "0", 0.01, 0.01, 0.12, 0.99)
+        Answer(Of Form2)(Sub(f)
+                             f.TextBox2.Text = "-1"
+                             f.Button1.PerformClick()
+                         End Sub)
+        Choose(Form1.荷重条件ToolStripMenuItem)
+        Pick(0.8, 0.01, 0.99, 0.5)
+        Choose(Form1.実行ToolStripMenuItem)
+        Assert.Equal({6}, Report("X方向荷重", 3).Keys)
     End Sub
 
     <Fact>
