@@ -17,6 +17,16 @@ Public Class DialogTests
         Pick(x1, y1, x2, y2)
     End Sub
 
+    Shared Sub SetLoad(ByVal fx As String, ByVal fy As String, ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double)
+        Answer(Of Form2)(Sub(f)
+                             f.TextBox1.Text = fx
+                             f.TextBox2.Text = fy
+                             f.Button1.PerformClick()
+                         End Sub)
+        Choose(Form1.荷重条件ToolStripMenuItem)
+        Pick(x1, y1, x2, y2)
+    End Sub
+
     <Fact>
     Sub TensionSetThroughTheDialogsGivesFLOverEA()
         Open(Bare)
@@ -33,12 +43,7 @@ Public Class DialogTests
         ' The left end held in x, its lower node in y too; the right end pulled with 5 a node.
         SetSupport(True, False, "0", 0.01, 0.01, 0.12, 0.99)
         SetSupport(True, True, "0", 0.01, 0.6, 0.12, 0.99)
-        Answer(Of Form2)(Sub(f)
-                             f.TextBox1.Text = "5"
-                             f.Button1.PerformClick()
-                         End Sub)
-        Choose(Form1.荷重条件ToolStripMenuItem)
-        Pick(0.8, 0.01, 0.99, 0.99)
+        SetLoad("5", "0", 0.8, 0.01, 0.99, 0.99)
         ' 保存 writes the loads as they were set.
         Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-loads.dat")
         File.Delete(saved)
@@ -76,12 +81,7 @@ Public Class DialogTests
 
         ' The report lists only the loads set after the reset.
         SetSupport(True, True, "0", 0.01, 0.01, 0.12, 0.99)
-        Answer(Of Form2)(Sub(f)
-                             f.TextBox2.Text = "-1"
-                             f.Button1.PerformClick()
-                         End Sub)
-        Choose(Form1.荷重条件ToolStripMenuItem)
-        Pick(0.8, 0.01, 0.99, 0.5)
+        SetLoad("0", "-1", 0.8, 0.01, 0.99, 0.5)
         Choose(Form1.実行ToolStripMenuItem)
         Assert.Equal({6}, Report("X方向荷重", 3).Keys)
     End Sub
