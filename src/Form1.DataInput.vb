@@ -27,11 +27,9 @@ Partial Public Class Form1
         If My.Computer.FileSystem.FileExists("femtemp") Then
             'データ入力プログラム
             'ループ用整数定義
-            Dim i, j, m, i0, i1, i2, i3, i4, k As Integer
-            Dim fx, fy, alpha As Single
-            Dim x0, x1, y0, y1, xmin, xmax, ymin, ymax As Single
-            Dim c As Char
-            Dim mtr As Integer
+            Dim i, j, m, i1, i2, i3, i4, k As Integer
+            Dim fx, fy As Single
+            Dim x1, y1, xmin, xmax, ymin, ymax As Single
 
             'データファイルの開閉
             FileOpen(1, "femtemp", OpenMode.Input)

@@ -75,7 +75,7 @@ Partial Public Class Form1
         g = Graphics.FromImage(PictureBox1.Image)
         draw1()
         Dim xl As Single = 0.0035 * PictureBox1.Width
-        Dim xp, yp, xr, yr, xl1, yl1, xr1, yr1 As Single
+        Dim xp, yp, xl1, yl1, xr1, yr1 As Single
         For k = 1 To nf
             xp = xx(ff(k))
             yp = yy(ff(k))
@@ -171,7 +171,7 @@ Partial Public Class Form1
         g.DrawLine(Pens.Red, xl2, yl2, xl4, yl4)
     End Sub
     Public Sub drawfixmark(ByVal x1, ByVal y1, ByVal ifx1, ByVal ifx2)
-        Dim l, xk1, yk1, xk2, yk2, xk3, yk3, xl1, yl1, xl2, yl2, xl3, yl3 As Single
+        Dim l, xk1, yk1, xk2, yk2, xl1, yl1, xl2, yl2, xl3, yl3 As Single
         ' Each restrained direction draws a triangle with sides of 2% of dxy, at 20° (pi/9). The x
         ' mark sits on the -x side of the node and the y mark on the -y side, both in model
         ' coordinates.
@@ -209,7 +209,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub リセットToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles リセットToolStripMenuItem.Click
-        Dim j, k As Integer
+        Dim j As Integer
         ' Only the first npt entries are cleared; nb and nf are reset, so the lists start empty.
         For j = 1 To npt
             ib(j) = 0
@@ -235,7 +235,6 @@ Partial Public Class Form1
     ''' NAME1. File number 2 must not already be open.
     ''' </summary>
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        Dim s As String
         SaveFileDialog1.Filter = "データファイル(*.da?)|*.da?"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FNAME = SaveFileDialog1.FileName

@@ -6,17 +6,16 @@ Partial Public Class Form1
     ''' Gauss quadrature. tk is cleared first, so a second call does not double the stiffness.
     ''' </summary>
     Sub fmtk()
-        Dim dlt(4, 9), dmat(4, 4), ee1, ee2, ee3, aa4, bb4, cc4, dd4, ff4, gg4, hh4, nu1, area2, det As Single
+        Dim dlt(4, 9), dmat(4, 4), ff4, hh4, area2 As Single
         Dim rt(4, 9) As Single
         Dim ddd(9, 9) As Single
         Dim tmp(9, 9) As Single
         Dim GIP(4) As Single
         Dim WIP(4) As Single
-        Dim ipsn, ij, ik, il, mn, m, n, n1, n2, n3, n4, [me] As Integer
-        Dim eta, zi, t1, uxx, uyy, uxy, uyx, df As Single
-        Dim ipt As Integer
+        Dim ij, ik, il, mn, m, n, n2, [me] As Integer
+        Dim eta, zi, uxx, uyy As Single
         Dim x1, x2, x3, x4, y1, y2, y3, y4 As Single
-        Dim yy1, yy2, yy3, yy4, zz1, zz2, zz3, zz4, dd, th As Single
+        Dim th As Single
         Dim lls(9) As Single
         ' lo(np2) is the diagonal of the last column, so it is the full length of the skyline
         ' store.
@@ -206,7 +205,6 @@ Partial Public Class Form1
     ''' tu(i) unchanged.
     ''' </summary>
     Private Sub fix1()
-        Dim iaa, ibb, jaa, jbb As Integer
         Dim i, j As Integer
         For i = 1 To np2
             If ifix(i) <> 0 Then
@@ -364,18 +362,15 @@ Partial Public Class Form1
     ''' the headings, stress columns are 1 equivalent, 2 σx, 3 σy and 4 τxy.
     ''' </summary>
     Public Sub output1()
-        Dim ex(4, 7) As Object, eexists As Boolean, strss(4, 4), strn(4, 7)
-        Dim eval(9, 9) As Object, vs(4) As Object, sss(4) As Object, ss As String
-        Dim fname1, ddrv, fold, sword, wddd, wfold As String
-        Dim massage1, ipos, sf1 As String, sinn As Single
+        Dim ss As String
+        Dim fname1, ddrv, fold, sword As String
+        Dim ipos As String
         Dim semax, vonmin As Single
-        Dim ref As Object
         Dim shell_return As Integer
         fname1 = "kekka"
 
         FileOpen(1, fname1, OpenMode.Output)
-        Dim msg11 As String
-        Dim i, j, hza As Integer
+        Dim i As Integer
         Print(1, "********************************************************" & vbCrLf)
         Print(1, "*          有限要素法による平面弾性問題解析            *" & vbCrLf)
         Print(1, "*         ==4節点アイソパラメトリック要素==            *" & vbCrLf)
