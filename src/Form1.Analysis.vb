@@ -320,8 +320,7 @@ Partial Public Class Form1
         Dim Depen As System.Drawing.Pen
 
         Dim faiz As Single
-        ' Fixed size, so npt must not exceed 20000.
-        Dim xiz(20000), yiz(20000) As Single
+        Dim xiz(mxnd), yiz(mxnd) As Single
         Dim x1, y1, x2, y2, x3, y3, x4, y4 As Single
         Dim xx1, yy1, xx2, yy2, xx3, yy3, xx4, yy4 As Single
 

@@ -15,10 +15,9 @@ Partial Public Class Form1
     Dim LB(4) As Integer
     ''' <summary>
     ''' VB array bounds are inclusive, so every array sized (mxnd) has mxnd + 1 slots, indexed 0
-    ''' to 20000. mxnd4 and mxnd8 are 4 and 8 times mxnd, but each is written as its own
-    ''' literal, so changing mxnd does not change them.
+    ''' to mxnd.
     ''' </summary>
-    Const mxnd As Integer = 20000, mxnd4 As Integer = 80000, mxnd8 As Integer = 160000
+    Const mxnd As Integer = 20000, mxnd4 As Integer = 4 * mxnd, mxnd8 As Integer = 8 * mxnd
     ''' <summary>
     ''' The slots for the neighbours of one node in memjt. A node shared by n elements has up to
     ''' 2n + 1 neighbours, so 16 slots serve nodes of up to seven elements.
@@ -34,16 +33,12 @@ Partial Public Class Form1
     ''' Each element of these Object arrays stays Nothing until it is assigned.
     ''' </summary>
     Dim ib(mxnd) As Object
-    ''' <summary>
-    ''' 40000 is twice mxnd but written as a literal, so it does not follow a change to mxnd.
-    ''' The same holds for tf, tf1 and tu.
-    ''' </summary>
-    Dim ifix(40000) As Object
+    Dim ifix(2 * mxnd) As Object
     Dim uu(mxnd) As Object, vv(mxnd) As Object
     Dim ff(mxnd) As Integer
-    Dim tf(40000) As Single
-    Dim tf1(40000) As Single
-    Dim tu(40000) As Single
+    Dim tf(2 * mxnd) As Single
+    Dim tf1(2 * mxnd) As Single
+    Dim tu(2 * mxnd) As Single
     Dim defcode As Integer
     Dim ldcode(mxnd) As Integer
     Dim yg1 As Single
