@@ -343,7 +343,7 @@ Partial Public Class Form1
 
         If i1 <> 1 Then
             dir = "y"
-            imax = (imax) / 2
+            imax = imax / 2
         Else
             dir = "x"
             imax = (imax + 1) / 2
@@ -387,14 +387,14 @@ Partial Public Class Form1
             x4 = xiz(ll(i))
             y4 = yiz(ll(i))
             ' World to screen transform, the same one used by the load and support drawing.
-            xx1 = sx * x1 + (xoff)
-            yy1 = sy * y1 + (yoff)
-            xx2 = sx * x2 + (xoff)
-            yy2 = sy * y2 + (yoff)
-            xx3 = sx * x3 + (xoff)
-            yy3 = sy * y3 + (yoff)
-            xx4 = sx * x4 + (xoff)
-            yy4 = sy * y4 + (yoff)
+            xx1 = sx * x1 + xoff
+            yy1 = sy * y1 + yoff
+            xx2 = sx * x2 + xoff
+            yy2 = sy * y2 + yoff
+            xx3 = sx * x3 + xoff
+            yy3 = sy * y3 + yoff
+            xx4 = sx * x4 + xoff
+            yy4 = sy * y4 + yoff
             g.DrawLine(Depen, xx1, yy1, xx2, yy2)
             g.DrawLine(Depen, xx2, yy2, xx3, yy3)
             g.DrawLine(Depen, xx3, yy3, xx4, yy4)

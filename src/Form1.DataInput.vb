@@ -148,9 +148,7 @@ Partial Public Class Form1
                 Input(1, NAME1)
             Finally
                 ' A file that stops part way is still closed, so that the next read can open it.
-                Dim iFiles(0) As Integer
-                iFiles(0) = 1
-                FileClose(iFiles)
+                FileClose(1)
             End Try
 
             ' The drawing area spans 6%–86% of the width and 8%–88% of the height. For a width of

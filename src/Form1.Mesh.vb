@@ -204,7 +204,6 @@ Partial Public Class Form1
                 ' Scaling the x position by 0.99 shifts the label left in proportion to its
                 ' distance from the left edge.
                 dum3 = 0.99 * dum3
-                dum4 = dum4
                 g.DrawString(Str(i), myfont2, Brushes.Red, dum3, dum4)
 
                 If i >= 10 And i < 100 Then dum = 0.012 * PictureBox1.Width

@@ -131,8 +131,6 @@ Partial Public Class Form1
                     ff(nf) = k
                     tf1(2 * ff(nf) - 1) = fx
                     tf1(2 * ff(nf)) = fy
-                    tf1(2 * ff(nf) - 1) = fx
-                    tf1(2 * ff(nf)) = fy
                     ldcode(k) = 1
                 End If
                 If loadflag = 1 Then Call drawloadvec(xp, yp, fx, fy)
@@ -215,7 +213,6 @@ Partial Public Class Form1
             ib(j) = 0
             ldcode(j) = 0
             ff(j) = 0
-            ldcode(j) = 0
             bccode(j) = 0
             ifix(2 * j - 1) = 0
             ifix(2 * j) = 0
