@@ -524,9 +524,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub 荷重条件ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 荷重条件ToolStripMenuItem.Click
-        Dim my As New Form2
+        Dim f2 As New Form2
         loadflag = 0
-        my.ShowDialog()
+        f2.ShowDialog()
         ' The item is enabled after the dialog closes, however the dialog was closed.
         ToolStripMenuItem5.Enabled = True
     End Sub

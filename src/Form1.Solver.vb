@@ -365,7 +365,7 @@ Partial Public Class Form1
         Dim ss As String
         Dim fname1, ddrv, fold, sword As String
         Dim ipos As String
-        Dim semax, vonmin As Single
+        Dim imax, semax As Single
         Dim shell_return As Integer
         fname1 = "kekka"
 
@@ -458,18 +458,18 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, "             x方向          ｙ方向        せん断         等価 " & vbCrLf)
         Print(1, " 節点番号        σx           σy           τxy          σe", vbCrLf)
-        ' Because the search starts at 0, semax stays 0 when no vonmis value is positive.
-        vonmin = 0.0
+        ' Because the search starts at 0, imax stays 0 when no vonmis value is positive.
+        semax = 0.0
         For i = 1 To npt
             Print(1, Space(2) & i, Format(stress(i, 2), "0.0000e+0"), Format(stress(i, 3), "0.0000e+0"), Format(stress(i, 4), "0.0000e+0"), Format(stress(i, 1), "0.0000e+0"), vbCrLf)
-            If vonmis(i) > vonmin Then
-                vonmin = vonmis(i)
-                semax = i
+            If vonmis(i) > semax Then
+                semax = vonmis(i)
+                imax = i
             End If
         Next i
         Print(1, vbCrLf)
         Print(1, vbCrLf)
-        Print(1, "semax=" & Format(vonmin, " 0.0000e+00  ") & " in Node No. " & semax & vbCrLf)
+        Print(1, "semax=" & Format(semax, " 0.0000e+00  ") & " in Node No. " & imax & vbCrLf)
         Print(1, vbCrLf)
         Print(1, "*************************************************", vbCrLf)
         Print(1, SPC(2), NAME1, SPC(3), Now & vbCrLf)
