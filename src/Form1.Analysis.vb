@@ -28,9 +28,9 @@ Partial Public Class Form1
         '解析処理
         Call femanal()
         ' After a run, only stress display stays available until a new file is read.
-        ToolStripMenuItem5.Enabled = False   '解析実行は不能に　応力表示のみ可能に
+        FEM解析FToolStripMenuItem.Enabled = False   '解析実行は不能に　応力表示のみ可能に
         応力表示SToolStripMenuItem.Enabled = True
-        メッシュ作成ToolStripMenuItem.Enabled = False
+        番号最適化OToolStripMenuItem.Enabled = False
     End Sub
 
 
@@ -585,14 +585,14 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub ヤング率ほかToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ヤング率ほかToolStripMenuItem.Click
         Dim fm As Form4
 
         fm = New Form4
         fm.ShowDialog()
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub FEM解析FToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FEM解析FToolStripMenuItem.Click
 
     End Sub
 

@@ -9,11 +9,11 @@ Partial Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '  ********** register security **********
 
-        ToolStripMenuItem3.Enabled = False
-        ToolStripMenuItem4.Enabled = False
+        保存SToolStripMenuItem.Enabled = False
+        リメッシュRToolStripMenuItem.Enabled = False
         実行ToolStripMenuItem.Enabled = False
         リスタートToolStripMenuItem.Enabled = True
-        メッシュ作成ToolStripMenuItem.Enabled = False
+        番号最適化OToolStripMenuItem.Enabled = False
         境界条件ToolStripMenuItem.Enabled = False
         表示VToolStripMenuItem.Enabled = False
         応力表示SToolStripMenuItem.Enabled = False
@@ -52,11 +52,11 @@ Partial Public Class Form1
         ' リスタート takes up the model that femtemp holds, without asking for a file.
         iremeshcode = If(sender Is リスタートToolStripMenuItem, 1, 0)
         Call dataread()
-        ToolStripMenuItem3.Enabled = True
-        ToolStripMenuItem4.Enabled = True
-        ToolStripMenuItem5.Enabled = True
+        保存SToolStripMenuItem.Enabled = True
+        リメッシュRToolStripMenuItem.Enabled = True
+        FEM解析FToolStripMenuItem.Enabled = True
         実行ToolStripMenuItem.Enabled = True
-        メッシュ作成ToolStripMenuItem.Enabled = True
+        番号最適化OToolStripMenuItem.Enabled = True
         境界条件ToolStripMenuItem.Enabled = True
         表示VToolStripMenuItem.Enabled = True
 
@@ -70,8 +70,8 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub メッシュ生成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メッシュ生成ToolStripMenuItem.Click, メッシュ作成ToolStripMenuItem.Click, 再描画ToolStripMenuItem.Click
-        ' ######################### メッシュ生成ToolStripMenuItem_Click ######################
+    Private Sub RENUMBERToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RENUMBERToolStripMenuItem.Click, 番号最適化OToolStripMenuItem.Click, 再描画ToolStripMenuItem.Click
+        ' ######################### RENUMBERToolStripMenuItem_Click ######################
         Call draw1()
     End Sub
 
@@ -253,7 +253,7 @@ Partial Public Class Form1
         Call draw1()
         Me.Cursor = Cursors.Default
         If renumflag >= 1 Then
-            メッシュ生成ToolStripMenuItem.Enabled = False
+            RENUMBERToolStripMenuItem.Enabled = False
         End If
 
     End Sub
@@ -273,18 +273,18 @@ Partial Public Class Form1
         Call draw1()
         Me.Cursor = Cursors.Default
         If renumflag >= 1 Then
-            メッシュ生成ToolStripMenuItem.Enabled = False
+            RENUMBERToolStripMenuItem.Enabled = False
         End If
 
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub メッシュ生成番号非表示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メッシュ生成番号非表示ToolStripMenuItem.Click
         elmcode = 0
         nodecode = 0
         Call draw1()
     End Sub
 
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub メッシュ生成番号表示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メッシュ生成番号表示ToolStripMenuItem.Click
         elmcode = 1
         nodecode = 1
         Call draw1()
@@ -528,14 +528,14 @@ Partial Public Class Form1
         loadflag = 0
         f2.ShowDialog()
         ' The item is enabled after the dialog closes, however the dialog was closed.
-        ToolStripMenuItem5.Enabled = True
+        FEM解析FToolStripMenuItem.Enabled = True
     End Sub
 
     Private Sub 変位拘束設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 変位拘束設定ToolStripMenuItem.Click
         Dim myform As New Form3
         dispflag = 0
         Call myform.ShowDialog()
-        ToolStripMenuItem5.Enabled = True
+        FEM解析FToolStripMenuItem.Enabled = True
     End Sub
 
 End Class

@@ -231,7 +231,7 @@ Partial Public Class Form1
     ''' per element (four node numbers and a material number), per support and per load, and finally
     ''' NAME1. File number 2 must not already be open.
     ''' </summary>
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub 保存SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 保存SToolStripMenuItem.Click
         SaveFileDialog1.Filter = "データファイル(*.da?)|*.da?"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FNAME = SaveFileDialog1.FileName
@@ -359,7 +359,7 @@ Partial Public Class Form1
         Clipboard.SetData(DataFormats.Bitmap, PictureBox1.Image)
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub リメッシュRToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles リメッシュRToolStripMenuItem.Click
         Dim f5 As New Form5
         ' loadflag is cleared before the dialog opens so a pending load selection cannot run on
         ' the model that is read afterwards.

@@ -21,7 +21,7 @@ Public Class DataTests
         Assert.Equal(File.ReadAllText(Example), File.ReadAllText(WorkFile("femtemp")))
         Assert.Contains("総節点数 = 15 , 総要素数 = 8", Form1.ToolStripStatusLabel1.Text)
         Assert.True(Ink() > 0)
-        For Each item As ToolStripMenuItem In {Form1.ToolStripMenuItem3, Form1.実行ToolStripMenuItem, Form1.境界条件ToolStripMenuItem, Form1.表示VToolStripMenuItem}
+        For Each item As ToolStripMenuItem In {Form1.保存SToolStripMenuItem, Form1.実行ToolStripMenuItem, Form1.境界条件ToolStripMenuItem, Form1.表示VToolStripMenuItem}
             Assert.True(item.Enabled, item.Text)
         Next
 
@@ -39,7 +39,7 @@ Public Class DataTests
         File.Delete(saved)
         File.Delete(saved & "2")
         AnswerFile(Form1.SaveFileDialog1, saved)
-        Choose(Form1.ToolStripMenuItem3)
+        Choose(Form1.保存SToolStripMenuItem)
         Dim lines As String() = File.ReadAllLines(saved)
         Assert.Equal("1 , 1 , 0.5 , 1 , 0", lines(10))
         Assert.Equal("6 , 3 , -4", lines(12))
@@ -47,7 +47,7 @@ Public Class DataTests
 
         Open(File.ReadAllText(saved))
         AnswerFile(Form1.SaveFileDialog1, saved & "2")
-        Choose(Form1.ToolStripMenuItem3)
+        Choose(Form1.保存SToolStripMenuItem)
         Assert.Equal(lines, File.ReadAllLines(saved & "2"))
     End Sub
 
@@ -127,7 +127,7 @@ Public Class DataTests
         Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-renumbered.dat")
         File.Delete(saved)
         AnswerFile(Form1.SaveFileDialog1, saved)
-        Choose(Form1.ToolStripMenuItem3)
+        Choose(Form1.保存SToolStripMenuItem)
         Dim lines As String() = File.ReadAllLines(saved)
         For i = 25 To 30
             Dim node As Integer = CInt(lines(i).Split(","c)(0))
@@ -140,9 +140,9 @@ Public Class DataTests
     <Fact>
     Sub RedrawsWithAndWithoutNumbersAndZoomsByTwoClicks()
         Open(Tension())
-        Choose(Form1.ToolStripMenuItem1)
+        Choose(Form1.メッシュ生成番号非表示ToolStripMenuItem)
         Dim plain As Integer = Ink()
-        Choose(Form1.ToolStripMenuItem2)
+        Choose(Form1.メッシュ生成番号表示ToolStripMenuItem)
         Dim numbered As Integer = Ink()
         Assert.True(numbered > plain)
 

@@ -38,7 +38,7 @@ Public Class DialogTests
                              f.TextBox4.Text = "1"
                              f.Button1.PerformClick()
                          End Sub)
-        Choose(Form1.ToolStripMenuItem6)
+        Choose(Form1.ヤング率ほかToolStripMenuItem)
         Assert.Equal("1 1 0 1", shown)
         ' The left end held in x, its lower node in y too; the right end pulled with 5 a node.
         SetSupport(True, False, "0", 0.01, 0.01, 0.12, 0.99)
@@ -48,7 +48,7 @@ Public Class DialogTests
         Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-loads.dat")
         File.Delete(saved)
         AnswerFile(Form1.SaveFileDialog1, saved)
-        Choose(Form1.ToolStripMenuItem3)
+        Choose(Form1.保存SToolStripMenuItem)
         Assert.Equal({"5 , 5 , 0", "6 , 5 , 0"}, File.ReadAllLines(saved).Skip(13).Take(2))
 
         Choose(Form1.実行ToolStripMenuItem)
@@ -76,7 +76,7 @@ Public Class DialogTests
         Dim saved As String = Path.Combine(Path.GetTempPath(), "4grid1-reset.dat")
         File.Delete(saved)
         AnswerFile(Form1.SaveFileDialog1, saved)
-        Choose(Form1.ToolStripMenuItem3)
+        Choose(Form1.保存SToolStripMenuItem)
         Assert.Equal({"6", "1", "2", "0", "0"}, File.ReadAllLines(saved)(0).Split(","c).Select(Function(s) s.Trim()))
 
         ' The report lists only the loads set after the reset.
@@ -108,7 +108,7 @@ Public Class DialogTests
                              stayed.Add(f.Visible)
                              f.Button2.PerformClick()
                          End Sub)
-        Choose(Form1.ToolStripMenuItem6)
+        Choose(Form1.ヤング率ほかToolStripMenuItem)
         Assert.Equal({"数値を入力してください : abc", "材料番号が正しくありません : 0"}, texts)
         Assert.Equal({True, True}, stayed)
         Choose(Form1.実行ToolStripMenuItem)

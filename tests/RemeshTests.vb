@@ -7,7 +7,7 @@ Public Class RemeshTests
                              f.TextBox1.Text = n
                              f.Button1.PerformClick()
                          End Sub)
-        Choose(Form1.ToolStripMenuItem4)
+        Choose(Form1.リメッシュRToolStripMenuItem)
     End Sub
 
     <Fact>
@@ -52,7 +52,7 @@ Public Class RemeshTests
                              Next
                              f.Button2.PerformClick()
                          End Sub)
-        Choose(Form1.ToolStripMenuItem4)
+        Choose(Form1.リメッシュRToolStripMenuItem)
         Assert.Equal({"分割数は2以上の整数を入力してください : 1", "分割数は2以上の整数を入力してください : x"}, texts)
         Assert.Equal({True, True}, stayed)
         Assert.Contains("総節点数 = 6 , 総要素数 = 2", Status())

@@ -16,7 +16,7 @@ Public Class ResultTests
             Assert.Equal({1.0, 0.0, 0.0, 1.0}, row.Select(Function(v) Math.Round(v, 4)))
         Next
         Assert.Contains("semax= 1.0000e+00", File.ReadAllText(WorkFile("kekka")))
-        Assert.False(Form1.ToolStripMenuItem5.Enabled)
+        Assert.False(Form1.FEM解析FToolStripMenuItem.Enabled)
         Assert.True(Form1.応力表示SToolStripMenuItem.Enabled)
     End Sub
 
@@ -81,7 +81,7 @@ Public Class ResultTests
     Sub DeformedShapeAndItsCopy()
         Open(Tension())
         Choose(Form1.実行ToolStripMenuItem)
-        Choose(Form1.ToolStripMenuItem1)
+        Choose(Form1.メッシュ生成番号非表示ToolStripMenuItem)
         Dim mesh As Integer = Ink()
         Choose(Form1.変形図ToolStripMenuItem)
         Assert.True(Ink() > mesh)

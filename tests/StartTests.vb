@@ -13,10 +13,10 @@ Public Class StartTests
         Dim main As Form = Restart()
         Assert.Same(Form1, main)
         Assert.Equal("mesh生成,FEM解析", main.Text)
-        For Each item As ToolStripMenuItem In {Form1.ファイルToolStripMenuItem, Form1.読み込みToolStripMenuItem, Form1.ToolStripMenuItem5, Form1.リスタートToolStripMenuItem, Form1.HelpToolStripMenuItem, Form1.送金登録ToolStripMenuItem}
+        For Each item As ToolStripMenuItem In {Form1.ファイルToolStripMenuItem, Form1.読み込みToolStripMenuItem, Form1.FEM解析FToolStripMenuItem, Form1.リスタートToolStripMenuItem, Form1.HelpToolStripMenuItem, Form1.送金登録ToolStripMenuItem}
             Assert.True(item.Enabled, item.Text)
         Next
-        For Each item As ToolStripMenuItem In {Form1.ToolStripMenuItem3, Form1.ToolStripMenuItem4, Form1.実行ToolStripMenuItem, Form1.メッシュ作成ToolStripMenuItem, Form1.境界条件ToolStripMenuItem, Form1.表示VToolStripMenuItem, Form1.応力表示SToolStripMenuItem}
+        For Each item As ToolStripMenuItem In {Form1.保存SToolStripMenuItem, Form1.リメッシュRToolStripMenuItem, Form1.実行ToolStripMenuItem, Form1.番号最適化OToolStripMenuItem, Form1.境界条件ToolStripMenuItem, Form1.表示VToolStripMenuItem, Form1.応力表示SToolStripMenuItem}
             Assert.False(item.Enabled, item.Text)
         Next
 
