@@ -350,9 +350,9 @@ Partial Public Class Form1
         ' ################################ optnum 関数 #############################
 
         Dim numo(mxnd) As Object, numn(mxnd) As Object, xmbmem(mxnd) As Object, ymbmem(mxnd) As Object
-        Dim m As Integer, n As Integer, l1 As Integer, l2 As Integer, km As Integer, nojoin As Integer, iand As Integer
+        Dim m As Integer, n As Integer, l1 As Integer, l2 As Integer, iand As Integer
         Dim j As Integer, nj As Integer, js As Integer
-        Dim idiffold As Integer, l As Integer, nodiff As Integer, it As Integer
+        Dim idiffold As Integer, l As Integer
 
         idiffold = idiff
         ' The numbering stays as it is unless a start node improves on it.
@@ -454,41 +454,7 @@ Partial Public Class Form1
 
         ' Adjacency and idiff are rebuilt in the new numbering, so a second renumbering starts
         ' from the improved gap.
-        For m = 1 To net
-            jt(m) = ii(m)
-            jt(m + mxnd) = jj(m)
-            jt(m + 2 * mxnd) = kk(m)
-            jt(m + 3 * mxnd) = ll(m)
-        Next
-
-        idiff = 1
-        For js = 1 To npt
-            jmem(js) = 0
-        Next
-
-        For m = 1 To net
-            For n = 1 To 4
-                nodiff = jt(mxnd * (n - 1) + m)
-                If nodiff = 0 Then Exit For
-                it = (nodiff - 1) * mxjoin
-                For k = 1 To 4
-                    If k <> n Then
-                        nojoin = jt(mxnd * (k - 1) + m)
-                        If nojoin = 0 Then Exit For
-                        l = jmem(nodiff)
-                        If l <> 0 Then
-                            For km = 1 To l
-                                If memjt(it + km) = nojoin Then GoTo 450
-                            Next
-                        End If
-                        jmem(nodiff) = jmem(nodiff) + 1
-                        memjt(it + jmem(nodiff)) = nojoin
-                        If Math.Abs(nodiff - nojoin) > idiff Then idiff = Math.Abs(nodiff - nojoin)
-                    End If
-450:
-                Next
-            Next
-        Next
+        Call setup()
 
     End Sub
 
