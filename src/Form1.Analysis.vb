@@ -36,8 +36,9 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' femtempにデータをセーブ
+    ''' 保存 passes its own file name, which gets the same layout.
     ''' </summary>
-    Public Sub fileout()
+    Public Sub fileout(Optional ByVal name As String = "femtemp")
         '-----------------------------
         '  file  "femtemp"  を出力
         '
@@ -49,7 +50,7 @@ Partial Public Class Form1
         '自分がいるパスを取得して、カレントディレクトリとする
         System.IO.Directory.SetCurrentDirectory(strCurDir)
         '
-        FileOpen(2, "femtemp", OpenMode.Output)
+        FileOpen(2, name, OpenMode.Output)
 
 
         '  CONTROL CARD

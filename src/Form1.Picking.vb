@@ -235,46 +235,7 @@ Partial Public Class Form1
         SaveFileDialog1.Filter = "データファイル(*.da?)|*.da?"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FNAME = SaveFileDialog1.FileName
-            FileOpen(2, FNAME, OpenMode.Output)
-            Print(2, Format(npt, " #### "))
-            Print(2, " , " & nm & " , ")
-            Print(2, Format(net, ", #### ") & " , ")
-            Print(2, nb & " , ")
-            Print(2, nf & ControlChars.CrLf)
-            Dim k As Integer
-            For k = 1 To npt
-                Print(2, Format(k, "  ####  ") & " , ")
-                Print(2, Format(xx(k), "#.####e+00 ") & " , ")
-                Print(2, Format(yy(k), "#.####e+00") & vbCrLf)
-            Next k
-            For k = 1 To nm
-                Print(2, k & " , ")
-                Print(2, ee(k) & " , ")
-                Print(2, pp(k) & " , ")
-                Print(2, hh(k) & vbCrLf)
-            Next k
-            For k = 1 To net
-                Print(2, Format(k, " ####  ") & " , ")
-                Print(2, Format(ii(k), ",  ####  ") & " , ")
-                Print(2, Format(jj(k), ",  ####  ") & " , ")
-                Print(2, Format(kk(k), ",  #### ") & " , ")
-                Print(2, Format(ll(k), ",  #### "))
-                Print(2, " , " & mm(k) & vbCrLf)
-            Next k
-            For k = 1 To nb
-                Print(2, ib(k) & " , ")
-                Print(2, ifix(2 * ib(k) - 1) & " , ")
-                Print(2, Format(uu(ib(k)), "General Number") & " , ")
-                Print(2, ifix(2 * ib(k)) & " , ")
-                Print(2, Format(vv(ib(k)), "General Number") & vbCrLf)
-            Next k
-            For k = 1 To nf
-                Print(2, ff(k) & " , ")
-                Print(2, tf1(2 * ff(k) - 1) & " , ")
-                Print(2, tf1(2 * ff(k)) & vbCrLf)
-            Next k
-            Print(2, NAME1 & vbCrLf)
-            FileClose(2)
+            Call fileout(FNAME)
         End If
     End Sub
     Private Sub 縦弾性定数ほかToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
